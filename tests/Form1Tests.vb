@@ -1,0 +1,124 @@
+Imports Microsoft.Win32
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Each test points the current user's "Local AppData" value into a scratch folder whose path holds
+''' a space, where two accounts of /etc/passwd have their Temp and Temporary Internet Files folders,
+''' and opens Form1 as the program does. The login user's own folder is left out.
+''' </summary>
+Public Class Form1Tests
+    Implements IDisposable
+    Private Const msShellFolders As String = "Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders"
+    Private Const msInternetFolder As String = "\Microsoft\Windows\Temporary Internet Files"
+    Private msRoot As String = IO.Path.Combine(IO.Path.GetTempPath(), "ClearAllTempFiles Tests " & Guid.NewGuid.ToString("N"))
+    Private moOldLocalAppData As Object = Registry.CurrentUser.OpenSubKey(msShellFolders)?.GetValue("Local AppData")
+    Private msAccounts() As String = IO.File.ReadAllLines("/etc/passwd").Select(Function(sLine) sLine.Split(":"c)(0)).ToArray
+    Private msLogin As String = Environment.UserName
+    Private msUserA As String
+    Private msUserB As String
+    Private frmMain As Form1
+
+    Public Sub New()
+        Dim sOthers() As String = msAccounts.Where(Function(sName) sName <> msLogin).ToArray
+        msUserA = sOthers(0)
+        msUserB = sOthers(1)
+        MakeFile(LocalOf(msUserA) & "\Temp\a.tmp", 2000000)
+        MakeFile(LocalOf(msUserA) & "\Temp\sub\b.tmp", 600000)
+        MakeFile(LocalOf(msUserA) & msInternetFolder & "\x.dat", 1400000)
+        MakeFile(LocalOf(msUserA) & msInternetFolder & "\cache\y.dat", 400000)
+        MakeFile(LocalOf(msUserB) & "\Temp\only.tmp", 1200000)
+        MakeFile(LocalOf(msUserB) & msInternetFolder & "\z.dat", 3700000)
+        Registry.CurrentUser.CreateSubKey(msShellFolders).SetValue("Local AppData", LocalOf(msLogin))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        frmMain?.Dispose()
+        Using rkShellFolders As RegistryKey = Registry.CurrentUser.CreateSubKey(msShellFolders)
+            If moOldLocalAppData Is Nothing Then
+                rkShellFolders.DeleteValue("Local AppData", False)
+            Else
+                rkShellFolders.SetValue("Local AppData", moOldLocalAppData)
+            End If
+        End Using
+        IO.Directory.Delete(msRoot, True)
+        IO.File.Delete(BatchFile)
+    End Sub
+
+    Private Function LocalOf(sUser As String) As String
+        Return IO.Path.Combine(msRoot, sUser, "AppData", "Local")
+    End Function
+
+    Private Sub MakeFile(sFile As String, lBytes As Long)
+        sFile = sFile.Replace("\"c, IO.Path.DirectorySeparatorChar)
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(sFile))
+        Using fsFile As New IO.FileStream(sFile, IO.FileMode.Create)
+            fsFile.SetLength(lBytes)
+        End Using
+    End Sub
+
+    Private Sub OpenForm()
+        AppDomain.CurrentDomain.SetPrincipalPolicy(Security.Principal.PrincipalPolicy.WindowsPrincipal)
+        frmMain = New Form1
+        frmMain.Show()
+        Application.DoEvents()
+    End Sub
+
+    Private Function Row(sName As String) As ListViewItem
+        Return frmMain.ListView1.Items.Cast(Of ListViewItem).Single(Function(lviRow) lviRow.Text = sName)
+    End Function
+
+    ''' <summary>Temp files, Temp size, Internet files and Internet size of a row.</summary>
+    Private Function Figures(sName As String) As String()
+        Return Row(sName).SubItems.Cast(Of ListViewItem.ListViewSubItem).Skip(3).Select(Function(lsiCell) lsiCell.Text).ToArray
+    End Function
+
+    Private Sub SelectRows(ParamArray sNames() As String)
+        For Each lviRow As ListViewItem In frmMain.ListView1.Items
+            lviRow.Selected = sNames.Contains(lviRow.Text)
+        Next
+    End Sub
+
+    Private ReadOnly Property BatchFile As String
+        Get
+            Return IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Form1).Assembly.Location), "ClearMyFolder.bat")
+        End Get
+    End Property
+
+    Private Sub AssertEveryUserListed()
+        Dim sNames() As String = frmMain.ListView1.Items.Cast(Of ListViewItem).Select(Function(lviRow) lviRow.Text).ToArray
+        Assert.Equal(msAccounts.OrderBy(Function(sName) sName), sNames.OrderBy(Function(sName) sName))
+        For i As Integer = 1 To sNames.Length - 1
+            Assert.True(String.Compare(sNames(i - 1), sNames(i)) <= 0, sNames(i - 1) & " before " & sNames(i))
+        Next
+        For Each sName As String In sNames
+            Dim sExpected As String = If(sName = msUserA OrElse sName = msUserB, LocalOf(sName), "")
+            Assert.Equal(sExpected, Row(sName).SubItems(2).Text)
+        Next
+        Assert.Equal("Found " & msAccounts.Length & " users.", frmMain.lblStatus.Text)
+    End Sub
+
+    <Fact>
+    Public Sub StartAndGetUsersListEveryAccountByNameWithItsFolder()
+        OpenForm()
+        AssertEveryUserListed()
+        For Each tsiGetUsers As ToolStripItem In {frmMain.cmdGetUsers, frmMain.GetUsersToolStripMenuItem}
+            frmMain.ListView1.Items.Clear()
+            frmMain.lblStatus.Text = ""
+            tsiGetUsers.PerformClick()
+            AssertEveryUserListed()
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub GetUsersDropsTheDomainFromTheLoginName()
+        Threading.Thread.CurrentPrincipal = New Security.Principal.GenericPrincipal(New Security.Principal.GenericIdentity("PC01\" & msLogin), Nothing)
+        Try
+            frmMain = New Form1
+            frmMain.Show()
+            Assert.Equal(LocalOf(msUserA), Row(msUserA).SubItems(2).Text)
+        Finally
+            Threading.Thread.CurrentPrincipal = Nothing
+        End Try
+    End Sub
+End Class
