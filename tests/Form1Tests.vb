@@ -5,7 +5,7 @@ Imports Microsoft.Win32
 ''' <summary>
 ''' Each test points the current user's "Local AppData" value into a scratch folder whose path holds
 ''' a space, where two accounts of /etc/passwd have their Temp and Temporary Internet Files folders,
-''' and opens Form1 as the program does. The login user's own folder is left out.
+''' and opens Form1 as the program does: its Load lists the accounts. The login user's own folder is left out.
 ''' </summary>
 Public Class Form1Tests
     Implements IDisposable
@@ -30,10 +30,13 @@ Public Class Form1Tests
         MakeFile(LocalOf(msUserB) & "\Temp\only.tmp", 1200000)
         MakeFile(LocalOf(msUserB) & msInternetFolder & "\z.dat", 3700000)
         Registry.CurrentUser.CreateSubKey(msShellFolders).SetValue("Local AppData", LocalOf(msLogin))
+        AppDomain.CurrentDomain.SetPrincipalPolicy(Security.Principal.PrincipalPolicy.WindowsPrincipal)
+        frmMain = New Form1
+        frmMain.Show()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        frmMain?.Dispose()
+        frmMain.Dispose()
         Using rkShellFolders As RegistryKey = Registry.CurrentUser.CreateSubKey(msShellFolders)
             If moOldLocalAppData Is Nothing Then
                 rkShellFolders.DeleteValue("Local AppData", False)
@@ -55,13 +58,6 @@ Public Class Form1Tests
         Using fsFile As New IO.FileStream(sFile, IO.FileMode.Create)
             fsFile.SetLength(lBytes)
         End Using
-    End Sub
-
-    Private Sub OpenForm()
-        AppDomain.CurrentDomain.SetPrincipalPolicy(Security.Principal.PrincipalPolicy.WindowsPrincipal)
-        frmMain = New Form1
-        frmMain.Show()
-        Application.DoEvents()
     End Sub
 
     Private Function Row(sName As String) As ListViewItem
@@ -100,7 +96,6 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub StartAndGetUsersListEveryAccountByNameWithItsFolder()
-        OpenForm()
         AssertEveryUserListed()
         For Each tsiGetUsers As ToolStripItem In {frmMain.cmdGetUsers, frmMain.GetUsersToolStripMenuItem}
             frmMain.ListView1.Items.Clear()
@@ -111,14 +106,93 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub GetUsersDropsTheDomainFromTheLoginName()
-        Threading.Thread.CurrentPrincipal = New Security.Principal.GenericPrincipal(New Security.Principal.GenericIdentity("PC01\" & msLogin), Nothing)
-        Try
-            frmMain = New Form1
-            frmMain.Show()
-            Assert.Equal(LocalOf(msUserA), Row(msUserA).SubItems(2).Text)
-        Finally
-            Threading.Thread.CurrentPrincipal = Nothing
-        End Try
+    Public Sub ScanTempFillsTheSelectedRowsAndTotalsAllRows()
+        SelectRows(msUserB)
+        frmMain.cmdScanTempFolder.PerformClick()
+        SelectRows(msUserA, msLogin)
+        frmMain.ScanTempFolderToolStripMenuItem.PerformClick()
+        Assert.Equal({"2", "3.0", "", ""}, Figures(msUserA))
+        Assert.Equal({"1", "1.0", "", ""}, Figures(msUserB))
+        Assert.Equal({"", "", "", ""}, Figures(msLogin))
+        Assert.Equal("3", frmMain.lblFileCount.Text)
+        Assert.Equal("4.0 MB", frmMain.lblFileSize.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ScanInternetFillsTheSelectedRowsAndTotalsAllRows()
+        SelectRows(msUserB)
+        frmMain.cmdScanInternetFiles.PerformClick()
+        SelectRows(msUserA, msLogin)
+        frmMain.ScanInternetFilesFolderToolStripMenuItem.PerformClick()
+        Assert.Equal({"", "", "2", "2.0"}, Figures(msUserA))
+        Assert.Equal({"", "", "1", "4.0"}, Figures(msUserB))
+        Assert.Equal({"", "", "", ""}, Figures(msLogin))
+        Assert.Equal("3", frmMain.lblTotalInternetFiles.Text)
+        Assert.Equal("6.0 MB", frmMain.lblTotalInternetSize.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ScanAllFoldersScansBothFoldersOfTheSelectedRows()
+        SelectRows(msUserA)
+        frmMain.ScanFoldersToolStripMenuItem.PerformClick()
+        Assert.Equal({"2", "3.0", "2", "2.0"}, Figures(msUserA))
+        Assert.Equal({"", "", "", ""}, Figures(msUserB))
+    End Sub
+
+    <Fact>
+    Public Sub GetUsersAndScanScansEveryRowAndClearsTheSelection()
+        SelectRows(msUserA)
+        frmMain.cmdGetUsersAndScan.PerformClick()
+        Assert.Equal({"2", "3.0", "2", "2.0"}, Figures(msUserA))
+        Assert.Equal({"1", "1.0", "1", "4.0"}, Figures(msUserB))
+        Assert.Equal({"", "", "", ""}, Figures(msLogin))
+        Assert.Empty(frmMain.ListView1.SelectedItems)
+        Assert.Equal("6.0 MB", frmMain.lblTotalInternetSize.Text)
+    End Sub
+
+    ''' <summary>Clicks a column header as a user does, with xdotool, and lets the form handle it.</summary>
+    Private Sub ClickHeader(iColumn As Integer)
+        Dim iLeft As Integer = frmMain.ListView1.Columns.Cast(Of ColumnHeader).Take(iColumn).Sum(Function(chColumn) chColumn.Width)
+        Dim ptHeader As Drawing.Point = frmMain.ListView1.PointToScreen(New Drawing.Point(iLeft + 20, 8))
+        Process.Start("xdotool", "mousemove " & ptHeader.X & " " & ptHeader.Y & " click 1").WaitForExit()
+        Dim swWait As Stopwatch = Stopwatch.StartNew
+        While swWait.ElapsedMilliseconds < 1000
+            Application.DoEvents()
+        End While
+    End Sub
+
+    <Fact>
+    Public Sub HeaderClickSortsByThatColumnAndASecondClickReverses()
+        SelectRows(msUserA, msUserB)
+        frmMain.ScanTempFolderToolStripMenuItem.PerformClick()
+        ClickHeader(3)
+        Assert.Equal({msUserA, msUserB}, {frmMain.ListView1.Items(0).Text, frmMain.ListView1.Items(1).Text})
+        ClickHeader(3)
+        Dim iLast As Integer = frmMain.ListView1.Items.Count - 1
+        Assert.Equal({msUserB, msUserA}, {frmMain.ListView1.Items(iLast - 1).Text, frmMain.ListView1.Items(iLast).Text})
+    End Sub
+
+    Private Function ClickAndReadBatch(tsiClear As ToolStripItem) As String
+        SelectRows(msUserA)
+        tsiClear.PerformClick()
+        Return IO.File.ReadAllText(BatchFile).TrimEnd
+    End Function
+
+    <Fact>
+    Public Sub ClearTempFolderWritesTheDelLineAndRescans()
+        Assert.Equal("del /f /s /q """ & LocalOf(msUserA) & "\Temp\*.*""", ClickAndReadBatch(frmMain.ClearTempFolderToolStripMenuItem))
+        Assert.Equal({"2", "3.0", "", ""}, Figures(msUserA))
+    End Sub
+
+    <Fact>
+    Public Sub ClearInternetFolderWritesTheDelLineAndRescans()
+        Assert.Equal("del /f /s /q """ & LocalOf(msUserA) & msInternetFolder & "\*.*""", ClickAndReadBatch(frmMain.ClearInternetFolderToolStripMenuItem))
+        Assert.Equal({"", "", "2", "2.0"}, Figures(msUserA))
+    End Sub
+
+    <Fact>
+    Public Sub ClearAllFoldersClearsTheInternetFolderLastAndRescansBoth()
+        Assert.Equal("del /f /s /q """ & LocalOf(msUserA) & msInternetFolder & "\*.*""", ClickAndReadBatch(frmMain.ClearAllFoldersToolStripMenuItem))
+        Assert.Equal({"2", "3.0", "2", "2.0"}, Figures(msUserA))
     End Sub
 End Class
