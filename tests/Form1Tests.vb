@@ -5,7 +5,8 @@ Imports Microsoft.Win32
 ''' <summary>
 ''' Each test points the current user's "Local AppData" value into a scratch folder whose path holds
 ''' a space, where two accounts of /etc/passwd have their Temp and Temporary Internet Files folders,
-''' and opens Form1 as the program does: its Load lists the accounts. The login user's own folder is left out.
+''' and opens Form1 as the program does: its Load lists the accounts. The login user's own folder
+''' is left out.
 ''' </summary>
 Public Class Form1Tests
     Implements IDisposable
