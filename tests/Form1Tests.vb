@@ -106,12 +106,17 @@ Public Class Form1Tests
         Next
     End Sub
 
+    ''' <summary>Scans B from the toolbar, then A and the login user (no folder) from the context menu.</summary>
+    Private Sub ScanBThenAAndLogin(tsiToolbar As ToolStripItem, tsiMenu As ToolStripItem)
+        SelectRows(msUserB)
+        tsiToolbar.PerformClick()
+        SelectRows(msUserA, msLogin)
+        tsiMenu.PerformClick()
+    End Sub
+
     <Fact>
     Public Sub ScanTempFillsTheSelectedRowsAndTotalsAllRows()
-        SelectRows(msUserB)
-        frmMain.cmdScanTempFolder.PerformClick()
-        SelectRows(msUserA, msLogin)
-        frmMain.ScanTempFolderToolStripMenuItem.PerformClick()
+        ScanBThenAAndLogin(frmMain.cmdScanTempFolder, frmMain.ScanTempFolderToolStripMenuItem)
         Assert.Equal({"2", "3.0", "", ""}, Figures(msUserA))
         Assert.Equal({"1", "1.0", "", ""}, Figures(msUserB))
         Assert.Equal({"", "", "", ""}, Figures(msLogin))
@@ -121,10 +126,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ScanInternetFillsTheSelectedRowsAndTotalsAllRows()
-        SelectRows(msUserB)
-        frmMain.cmdScanInternetFiles.PerformClick()
-        SelectRows(msUserA, msLogin)
-        frmMain.ScanInternetFilesFolderToolStripMenuItem.PerformClick()
+        ScanBThenAAndLogin(frmMain.cmdScanInternetFiles, frmMain.ScanInternetFilesFolderToolStripMenuItem)
         Assert.Equal({"", "", "2", "2.0"}, Figures(msUserA))
         Assert.Equal({"", "", "1", "4.0"}, Figures(msUserB))
         Assert.Equal({"", "", "", ""}, Figures(msLogin))
