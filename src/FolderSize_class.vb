@@ -12,8 +12,6 @@ Public Class FolderSize_class
         '* Purpose: This procedure will count every file in the folder and its subfolders and add up their sizes	*
         '*************************************************************************************************************
         Try
-            TotalFileSize = 0
-            NumberOfFiles = 0
             For Each fiFile As IO.FileInfo In New IO.DirectoryInfo(msPath).EnumerateFiles("*", IO.SearchOption.AllDirectories)
                 TotalFileSize += fiFile.Length
                 NumberOfFiles += 1
