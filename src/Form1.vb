@@ -167,9 +167,9 @@ Public Class Form1
 				Item.SubItems.Add(wmi("sid").ToString)
 				' The other user's Local AppData path is built by swapping the current user name
 				' in the current user's path, so C:\Users\UserA\AppData\Local becomes
-				' C:\Users\UserB\AppData\Local. Replace is case-sensitive and changes every
-				' occurrence.
-				Dim sPath As String = sLocalFolder.Replace(sTempUser, sName)
+				' C:\Users\UserB\AppData\Local. Only the first folder name that is the user name, in
+				' any letter case, or starts with it and a dot (UserA.PC) is swapped.
+				Dim sPath As String = New Regex("\\" & Regex.Escape(sTempUser) & "(?=[\\.])", RegexOptions.IgnoreCase).Replace(sLocalFolder, Function(mtUser) "\" & sName, 1)
 				If IO.Directory.Exists(sPath) Then
 					Item.SubItems.Add(sPath)
 				Else

@@ -3,16 +3,18 @@ Imports Microsoft.Win32
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Each test points the current user's "Local AppData" value into a scratch folder whose path holds
-''' a space, where two accounts of /etc/passwd have their Temp and Temporary Internet Files folders,
-''' and opens Form1 as the program does: its Load lists the accounts. The login user's own folder
-''' is left out.
+''' Each test points the current user's "Local AppData" value, written as Windows writes it, into a
+''' scratch folder whose path holds a space, where two accounts of /etc/passwd have their Temp and
+''' Temporary Internet Files folders, and opens Form1 as the program does: its Load lists the
+''' accounts. The login user's own folder is left out. The accounts' parent folder is named like
+''' C:\Users for an account named User: the login name with an s.
 ''' </summary>
 Public Class Form1Tests
     Implements IDisposable
     Private Const msShellFolders As String = "Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders"
     Private Const msInternetFolder As String = "\Microsoft\Windows\Temporary Internet Files"
     Private msRoot As String = IO.Path.Combine(IO.Path.GetTempPath(), "ClearAllTempFiles Tests " & Guid.NewGuid.ToString("N"))
+    Private msUsers As String = msRoot & "\" & Environment.UserName & "s"
     Private moOldLocalAppData As Object = Registry.CurrentUser.OpenSubKey(msShellFolders)?.GetValue("Local AppData")
     Private msAccounts() As String = IO.File.ReadAllLines("/etc/passwd").Select(Function(sLine) sLine.Split(":"c)(0)).ToArray
     Private msLogin As String = Environment.UserName
@@ -50,7 +52,7 @@ Public Class Form1Tests
     End Sub
 
     Private Function LocalOf(sUser As String) As String
-        Return IO.Path.Combine(msRoot, sUser, "AppData", "Local")
+        Return msUsers.Replace("/"c, "\"c) & "\" & sUser & "\AppData\Local"
     End Function
 
     Private Sub MakeFile(sFile As String, lBytes As Long)
@@ -104,6 +106,11 @@ Public Class Form1Tests
             tsiGetUsers.PerformClick()
             AssertEveryUserListed()
         Next
+        ' The login user's folder name written in capitals still gives each account its own folder.
+        MakeFile(LocalOf(msLogin.ToUpper) & "\Temp\own.tmp", 1)
+        Registry.CurrentUser.CreateSubKey(msShellFolders).SetValue("Local AppData", LocalOf(msLogin.ToUpper))
+        frmMain.cmdGetUsers.PerformClick()
+        AssertEveryUserListed()
     End Sub
 
     ''' <summary>Scans B from the toolbar, then A and the login user (no folder) from the context menu.</summary>
