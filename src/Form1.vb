@@ -397,7 +397,7 @@ Public Class Form1
 		Try
 			sFileName = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\ClearMyFolder.bat"
 			SetStatus("Clearing " & MyFolder & "...", Color.Yellow)
-			RunAsBatchFile(sCommand, My.Application.Info.DirectoryPath & "\ClearMyFolder.bat", AppWinStyle.NormalFocus, True, 60)
+			RunAsBatchFile(sCommand, sFileName, AppWinStyle.NormalFocus, True, 60)
 		Catch ex As Exception
 			WriteToErrorLog(msModuleName, "ClearMyFolder", ex.Message & vbNewLine & "Command: " & sResult, Erl)
 		Finally

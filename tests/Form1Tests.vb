@@ -33,6 +33,7 @@ Public Class Form1Tests
         MakeFile(LocalOf(msUserB) & "\Temp\only.tmp", 1200000)
         MakeFile(LocalOf(msUserB) & msInternetFolder & "\z.dat", 3700000)
         Registry.CurrentUser.CreateSubKey(msShellFolders).SetValue("Local AppData", LocalOf(msLogin))
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(BatchFile))
         AppDomain.CurrentDomain.SetPrincipalPolicy(Security.Principal.PrincipalPolicy.WindowsPrincipal)
         frmMain = New Form1
         frmMain.Show()
@@ -80,7 +81,7 @@ Public Class Form1Tests
 
     Private ReadOnly Property BatchFile As String
         Get
-            Return IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Form1).Assembly.Location), "ClearMyFolder.bat")
+            Return IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "ClearMyFolder.bat")
         End Get
     End Property
 
