@@ -26,6 +26,7 @@ Module modWindows
         Try
             If WriteTextToFile(sText, sPath) Then
                 Shell(sPath, WindowStyle, WaitForClosure, TimeOutInSeconds * 1000)
+                bReturn = True
             End If
         Catch ex As Exception
             modError.WriteToErrorLog(msModuleName, "RunAsBatchFile", ex.Message, Erl())
