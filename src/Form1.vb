@@ -399,7 +399,7 @@ Public Class Form1
 			SetStatus("Clearing " & MyFolder & "...", Color.Yellow)
 			RunAsBatchFile(sCommand, sFileName, AppWinStyle.NormalFocus, True, 60)
 		Catch ex As Exception
-			WriteToErrorLog(msModuleName, "ClearMyFolder", ex.Message & vbNewLine & "Command: " & sResult, Erl)
+			WriteToErrorLog(msModuleName, "ClearMyFolder", ex.Message & vbNewLine & "Command: " & sCommand, Erl)
 		Finally
 		End Try
 	End Sub
