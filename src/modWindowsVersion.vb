@@ -66,6 +66,7 @@ Module modWindowsVersion
             prxProessToInstall = Process.Start(psiProcessToInstall)
             sTextReturned = prxProessToInstall.StandardOutput.ReadToEnd
             prxProessToInstall.WaitForExit(TimeOutInSeconds)
+            prxProessToInstall.Dispose()
             prxProessToInstall = Nothing
             bReturn = True
         Catch ex As Exception
