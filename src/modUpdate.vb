@@ -9,7 +9,7 @@ Imports System.Diagnostics
 
 Module modUpdate
     Private msModuleName As String = "modUpdate"
-    Private msUrlOfUpdateFile As String = "http://updates.example/zips/Tools/ClearAllTempsFiles/ClearAllTempFiles.Install.exe"
+    Private msUrlOfUpdateFile As String = "https://updates.example/zips/Tools/ClearAllTempsFiles/ClearAllTempFiles.Install.exe"
     Private msTargetForDownloadUpdateFile As String = "c:\zaldatia\temp\" & My.Application.Info.AssemblyName.Replace(" ", "_") & ".Update.exe"
     'Routine which will allow the  application to wait some time without freezing
     Sub Wait(ByVal WaitInSeconds As Integer)
