@@ -157,6 +157,9 @@ Public Class Form1
 			' "PC01\UserA" gives 5 and keeps "UserA". With no backslash it returns 0 and the whole
 			' name is kept.
 			Dim sTempUser As String = My.User.Name.Substring(InStr(My.User.Name, "\"))
+			' The first folder name that is the user name, in any letter case, or starts with it and a
+			' dot (UserA.PC).
+			Dim rxTempUser As New Regex("\\" & Regex.Escape(sTempUser) & "(?=[\\.])", RegexOptions.IgnoreCase)
 
 			Dim searcher As System.Management.ManagementObjectSearcher = New System.Management.ManagementObjectSearcher("SELECT * FROM Win32_UserAccount")
 
@@ -167,9 +170,8 @@ Public Class Form1
 				Item.SubItems.Add(wmi("sid").ToString)
 				' The other user's Local AppData path is built by swapping the current user name
 				' in the current user's path, so C:\Users\UserA\AppData\Local becomes
-				' C:\Users\UserB\AppData\Local. Only the first folder name that is the user name, in
-				' any letter case, or starts with it and a dot (UserA.PC) is swapped.
-				Dim sPath As String = New Regex("\\" & Regex.Escape(sTempUser) & "(?=[\\.])", RegexOptions.IgnoreCase).Replace(sLocalFolder, Function(mtUser) "\" & sName, 1)
+				' C:\Users\UserB\AppData\Local. Only that one folder name is swapped.
+				Dim sPath As String = rxTempUser.Replace(sLocalFolder, Function(mtUser) "\" & sName, 1)
 				If IO.Directory.Exists(sPath) Then
 					Item.SubItems.Add(sPath)
 				Else

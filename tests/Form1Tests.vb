@@ -14,7 +14,7 @@ Public Class Form1Tests
     Private Const msShellFolders As String = "Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders"
     Private Const msInternetFolder As String = "\Microsoft\Windows\Temporary Internet Files"
     Private msRoot As String = IO.Path.Combine(IO.Path.GetTempPath(), "ClearAllTempFiles Tests " & Guid.NewGuid.ToString("N"))
-    Private msUsers As String = msRoot & "\" & Environment.UserName & "s"
+    Private msUsers As String = (msRoot & "\" & Environment.UserName & "s").Replace("/"c, "\"c)
     Private moOldLocalAppData As Object = Registry.CurrentUser.OpenSubKey(msShellFolders)?.GetValue("Local AppData")
     Private msAccounts() As String = IO.File.ReadAllLines("/etc/passwd").Select(Function(sLine) sLine.Split(":"c)(0)).ToArray
     Private msLogin As String = Environment.UserName
@@ -53,7 +53,7 @@ Public Class Form1Tests
     End Sub
 
     Private Function LocalOf(sUser As String) As String
-        Return msUsers.Replace("/"c, "\"c) & "\" & sUser & "\AppData\Local"
+        Return msUsers & "\" & sUser & "\AppData\Local"
     End Function
 
     Private Sub MakeFile(sFile As String, lBytes As Long)
