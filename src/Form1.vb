@@ -51,7 +51,7 @@ Public Class Form1
 		If dVersion >= 6.2 Then mbWin10 = True
 
 		GetMyUsers()
-		SortMyListViewByColumn(ListView1, 0, True)
+		SortMyListViewByColumn(ListView1, ListColums.UserName, True)
 	End Sub
 
 	Private Function CreateWellKnownSids() As List(Of String)
@@ -207,8 +207,8 @@ Public Class Form1
 			SetStatus("Getting List of Users...", Color.LightYellow)
 
 			For Each Item1 As ListViewItem In ListView1.Items
-				Dim sID As String = Item1.SubItems(1).Text
-				Item1.SubItems(2).Text = GetTheValue(sID)
+				Dim sID As String = Item1.SubItems(ListColums.sID).Text
+				Item1.SubItems(ListColums.LocalPath).Text = GetTheValue(sID)
 			Next
 		Catch ex As Exception
 			WriteToErrorLog(msModuleName, "GetUserFolder", ex.Message, Erl)
