@@ -124,7 +124,7 @@ Public Class Form1
 				ListView1.Items.Add(Item)
 			Next
 		Catch ex As Exception
-			WriteToErrorLog(msModuleName, "AAAAAAAAAAA", ex.Message, Erl)
+			WriteToErrorLog(msModuleName, "PrintToolStripButton_Click", ex.Message, Erl)
 		End Try
 	End Sub
 
@@ -389,7 +389,6 @@ Public Class Form1
 	End Sub
 
 	Private Sub ClearMyFolder(MyFolder As String)
-		Dim sResult As String = ""
 		' Quoted so profile paths containing spaces reach del as one argument.
 		Dim sPath As String = DoubleQuoteMyPath(MyFolder & "\*.*")
 		' /f includes read-only files, /s walks subfolders and /q skips the confirmation prompt;
