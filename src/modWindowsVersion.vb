@@ -31,21 +31,21 @@ Module modWindowsVersion
         Return sReturn
     End Function
     Function MakeZeroIfNull(ByVal oValue As Object, Optional ByVal ValueIfNull As Object = "") As Double
-        Dim sReturn As Double = 0
+        Dim dReturn As Double = 0
         Try
             If oValue Is Nothing Then
             Else
                 oValue = oValue.ToString.Replace(",", "").Replace(" ", "")
                 If IsNumeric(oValue) Then
-                    sReturn = CDbl(oValue)
+                    dReturn = CDbl(oValue)
                 Else
-                    If ValueIfNull <> "" Then sReturn = CDbl(ValueIfNull)
+                    If ValueIfNull <> "" Then dReturn = CDbl(ValueIfNull)
                 End If
             End If
         Catch ex As Exception
             modError.WriteToErrorLog(msModuleName, "MakeZeroIfNull", ex.Message, Erl())
         End Try
-        Return sReturn
+        Return dReturn
     End Function
     Function RunMyProcessAndReturnText(ByVal sProcToRun As String, ByVal sArgument As String _
                                        , ByRef sTextReturned As String, Optional TimeOutInSeconds As Long = 5 _
@@ -53,21 +53,21 @@ Module modWindowsVersion
         Dim bReturn As Boolean = False
         Try
             TimeOutInSeconds = TimeOutInSeconds * 1000
-            Dim prxProessToInstall As Process
-            Dim psiProcessToInstall As New ProcessStartInfo
-            psiProcessToInstall.FileName = sProcToRun
-            psiProcessToInstall.UseShellExecute = bUseShell
-            psiProcessToInstall.Arguments = sArgument
-            psiProcessToInstall.RedirectStandardOutput = True
-            psiProcessToInstall.RedirectStandardError = False
-            psiProcessToInstall.WindowStyle = ProcessWindowStyle.Normal
-            psiProcessToInstall.CreateNoWindow = True
+            Dim prxProcessToRun As Process
+            Dim psiProcessToRun As New ProcessStartInfo
+            psiProcessToRun.FileName = sProcToRun
+            psiProcessToRun.UseShellExecute = bUseShell
+            psiProcessToRun.Arguments = sArgument
+            psiProcessToRun.RedirectStandardOutput = True
+            psiProcessToRun.RedirectStandardError = False
+            psiProcessToRun.WindowStyle = ProcessWindowStyle.Normal
+            psiProcessToRun.CreateNoWindow = True
 
-            prxProessToInstall = Process.Start(psiProcessToInstall)
-            sTextReturned = prxProessToInstall.StandardOutput.ReadToEnd
-            prxProessToInstall.WaitForExit(TimeOutInSeconds)
-            prxProessToInstall.Dispose()
-            prxProessToInstall = Nothing
+            prxProcessToRun = Process.Start(psiProcessToRun)
+            sTextReturned = prxProcessToRun.StandardOutput.ReadToEnd
+            prxProcessToRun.WaitForExit(TimeOutInSeconds)
+            prxProcessToRun.Dispose()
+            prxProcessToRun = Nothing
             bReturn = True
         Catch ex As Exception
             WriteToErrorLog(msModuleName, "RunMyProcessAndReturnText" _
