@@ -10,7 +10,7 @@ Module modWindows
         Try
             Dim sReturn As String = ""
             sReturn = sPath.ToString.Replace("""", "")
-            If sReturn.ToString.Contains(" ") Then
+            If sReturn.Contains(" ") Then
                 sReturn = """" & sReturn & """"
             End If
             Return sReturn
